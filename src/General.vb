@@ -63,6 +63,7 @@ Module General
         Public BackupBatteryFullLifeTime As UInteger
     End Class
 
+    <StructLayout(LayoutKind.Sequential)> _
     Public Class SYSTEM_POWER_STATUS_EX2
         Public ACLineStatus As Byte
         Public BatteryFlag As Byte
@@ -501,9 +502,9 @@ ByVal lpSystemPowerStatus As SYSTEM_POWER_STATUS_EX2, ByVal dwLen As UInt32, ByV
     Function AppPath() As String
         Dim path As String
 
-        ' CodeBase is the full path of the executable. The returned folder has no trailing
-        ' backslash, so callers add "\".
-        path = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName().CodeBase)
+        ' CodeBase is the URI of the executable, so its local path is taken. The returned folder
+        ' has no trailing backslash, so callers add "\".
+        path = System.IO.Path.GetDirectoryName(New Uri(System.Reflection.Assembly.GetExecutingAssembly.GetName().CodeBase).LocalPath)
         Return path
     End Function
 

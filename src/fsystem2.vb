@@ -334,7 +334,7 @@ Public Class fsystem2
                     PLockedMess()
                 End Try
                 Try
-                    SetString(RootKey.LocalMachine, "SOFTWARE\Microsoft\RIL\OperatorNames", curname, TextBox1.Text)
+                    DeleteValue(RootKey.LocalMachine, "SOFTWARE\Microsoft\RIL\OperatorNames", curname)
                 Catch ex As Exception
                 End Try
                 ' Clears and unlocks the inputs so that another provider and name can be chosen.

@@ -16,15 +16,19 @@ Module Phone
     Private reloj As Timer
 
     ''' <summary>
+    ''' Starts the watch on the screens; the runner starts it before each test.
+    ''' </summary>
+    Sub Watch()
+        reloj = New Timer()
+        reloj.Interval = 50
+        AddHandler reloj.Tick, AddressOf Tick
+        reloj.Start()
+    End Sub
+
+    ''' <summary>
     ''' Starts the program's main window, as the program's own Sub Main does.
     ''' </summary>
     Function StartMain() As Main
-        If reloj Is Nothing Then
-            reloj = New Timer()
-            reloj.Interval = 50
-            AddHandler reloj.Tick, AddressOf Tick
-            reloj.Start()
-        End If
         Dim m As New Main()
         m.Show()
         Application.DoEvents()
@@ -62,12 +66,16 @@ Module Phone
                 vistos.Add(f)
                 Dim accion As Action(Of Form) = acciones(f.GetType())
                 acciones.Remove(f.GetType())
-                Try
-                    accion(f)
-                Catch ex As Exception
-                    fallo = ex
-                End Try
-                f.Close()
+                ' Run outside the timer's tick, which does not fire again while it runs, so that
+                ' the screens and messages the action opens are seen too.
+                f.BeginInvoke(New MethodInvoker(Sub()
+                                                    Try
+                                                        accion(f)
+                                                    Catch ex As Exception
+                                                        fallo = ex
+                                                    End Try
+                                                    f.Close()
+                                                End Sub))
             End If
         Next
     End Sub

@@ -22,6 +22,8 @@ Module Runner
             Process.Start("cp", "-r """ & seed & "/Windows"" """ & phone & "/""").WaitForExit()
             Dim info As New ProcessStartInfo("mono", "--debug """ & exe & """ " & test)
             info.UseShellExecute = False
+            ' The phone has no current folder: its relative paths start at the root.
+            info.WorkingDirectory = "/"
             info.EnvironmentVariables("HOME") = phone
             info.EnvironmentVariables("MONO_REGISTRY_PATH") = Path.Combine(phone, ".mono/registry")
             info.EnvironmentVariables("PHONE_ROOT") = phone
@@ -30,7 +32,7 @@ Module Runner
             ' Half an hour off UTC, so that a local-time round trip that goes wrong shows.
             info.EnvironmentVariables("TZ") = "Asia/Kolkata"
             Using p As Process = Process.Start(info)
-                If Not p.WaitForExit(120000) Then
+                If Not p.WaitForExit(60000) Then
                     p.Kill()
                 End If
                 If p.HasExited AndAlso p.ExitCode = 0 Then
@@ -62,6 +64,7 @@ Module Runner
     Private Function RunOne(ByVal test As String) As Integer
         Dim partes As String() = test.Split("."c)
         Dim metodo As MethodInfo = Assembly.GetExecutingAssembly().GetType("Tests." & partes(0)).GetMethod(partes(1))
+        Phone.Watch()
         Try
             metodo.Invoke(Nothing, Nothing)
             Return 0
