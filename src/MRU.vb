@@ -1,5 +1,3 @@
-Imports System.IO
-
 ''' <summary>
 ''' The Home screen's recent programs: the multi-string InitialOrder under
 ''' HKCU\Software\Microsoft\Shell\StartMRU, one shortcut (".lnk", relative to the Start Menu
@@ -24,8 +22,8 @@ Public Class MRU
         slots = Registry.GetStringMulti(Registry.RootKey.CurrentUser, "Software\Microsoft\Shell\StartMRU", "InitialOrder")
         ComboBox1.Items.AddRange(slots)
         ComboBox1.SelectedIndex = 0
-        For Each lnk As String In Directory.GetFiles(GetFolderPath(SpecialFolder.StartMenu), "*.lnk")
-            ComboBox2.Items.Add(Path.GetFileName(lnk))
+        For Each lnk As String In System.IO.Directory.GetFiles(GetFolderPath(SpecialFolder.StartMenu), "*.lnk")
+            ComboBox2.Items.Add(System.IO.Path.GetFileName(lnk))
         Next
     End Sub
 

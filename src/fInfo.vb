@@ -1,5 +1,3 @@
-Imports System.Runtime.InteropServices
-
 Public Class fInfo
 
     Public Sub New()
@@ -34,7 +32,7 @@ Public Class fInfo
         Label5.Text = "Storage: " & EnMB(total) & " MB, free " & EnMB(totallibre) & " MB"
         Label6.Text = "Total memory: " & TotalMemory() & " MB"
 
-        GetSystemPowerStatusEx2(bateria, Marshal.SizeOf(bateria), False)
+        GetSystemPowerStatusEx2(bateria, System.Runtime.InteropServices.Marshal.SizeOf(bateria), False)
         ' A BatteryFlag of 128 means the phone has no battery.
         Label7.Text = "AC: " & IIf(bateria.ACLineStatus = 1, "On", "Off") & ", Battery: " & _
             IIf(bateria.BatteryFlag = 128, "none", bateria.BatteryLifePercent & "%")

@@ -1,5 +1,3 @@
-Imports System.Runtime.InteropServices
-
 ''' <summary>
 ''' The phone's clock. ponHora fills a SYSTEMTIME in UTC and sets it with coredll's SetSystemTime.
 ''' </summary>
@@ -16,7 +14,7 @@ Module systime
         Public wMilliseconds As UInt16
     End Structure
 
-    <DllImport("coredll.dll")> _
+    <System.Runtime.InteropServices.DllImport("coredll.dll")> _
     Public Function SetSystemTime(ByRef lpSystemTime As SYSTEMTIME) As Boolean
     End Function
 
