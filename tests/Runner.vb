@@ -29,7 +29,7 @@ Module Runner
             info.EnvironmentVariables("PHONE_ROOT") = phone
             info.EnvironmentVariables("COREDLL_LOG") = Path.Combine(phone, "coredll.log")
             info.EnvironmentVariables("MONO_IOMAP") = "all"
-            ' Half an hour off UTC, so that a local-time round trip that goes wrong shows.
+            ' Five and a half hours off UTC, so that a local-time round trip that goes wrong shows.
             info.EnvironmentVariables("TZ") = "Asia/Kolkata"
             Using p As Process = Process.Start(info)
                 If Not p.WaitForExit(60000) Then
