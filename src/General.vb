@@ -291,9 +291,10 @@ ByVal lpSystemPowerStatus As SYSTEM_POWER_STATUS_EX2, ByVal dwLen As UInt32, ByV
 
         Dim FileInfo As IO.FileInfo
         Dim DirInfo As New IO.DirectoryInfo(fPath)
-        Dim FilesInfo() As IO.FileInfo = DirInfo.GetFiles(fname)
+        Dim FilesInfo() As IO.FileInfo
         Dim vsize As Long = 0
         Try
+            FilesInfo = DirInfo.GetFiles(fname)
             For Each FileInfo In FilesInfo
                 vsize = FileInfo.Length
             Next
@@ -478,6 +479,7 @@ ByVal lpSystemPowerStatus As SYSTEM_POWER_STATUS_EX2, ByVal dwLen As UInt32, ByV
                 Return "WM5"
             End If
         End If
+        Return OSvers
 
     End Function
     Public Function IsConnected() As Boolean
@@ -485,9 +487,9 @@ ByVal lpSystemPowerStatus As SYSTEM_POWER_STATUS_EX2, ByVal dwLen As UInt32, ByV
         System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.WaitCursor
         Dim request As System.Net.HttpWebRequest = CType(System.Net.HttpWebRequest.Create("http://www.google.com"), _
         System.Net.HttpWebRequest)
-        ' HttpWebRequest.Timeout is in milliseconds. Any exception, including a timeout, is
-        ' reported as not connected.
-        request.Timeout = 10
+        ' HttpWebRequest.Timeout is in milliseconds, so this waits 10 seconds. Any exception,
+        ' including a timeout, is reported as not connected.
+        request.Timeout = 10000
         Try
             Dim resp As System.Net.HttpWebResponse = CType(request.GetResponse(), System.Net.HttpWebResponse)
             resp.Close()
@@ -571,8 +573,8 @@ ByVal lpSystemPowerStatus As SYSTEM_POWER_STATUS_EX2, ByVal dwLen As UInt32, ByV
             End If
 
             Dim ldatosrecurso As IO.Stream = laappDVA.GetManifestResourceStream(srecurso)
-            Dim losdatos As IO.Stream = IO.File.Create(carpeta & archivo)
             Dim leerdatos As New IO.BinaryReader(ldatosrecurso)
+            Dim losdatos As IO.Stream = IO.File.Create(carpeta & archivo)
             Dim grabardatos As New IO.BinaryWriter(losdatos)
             Dim salir As Boolean = False
             ' Copies one byte at a time until ReadByte throws at the end of the stream. Any other
@@ -647,6 +649,7 @@ ByVal lpSystemPowerStatus As SYSTEM_POWER_STATUS_EX2, ByVal dwLen As UInt32, ByV
                 bDatumRead = True
             Catch ex As System.Exception
                 bDatumRead = False
+                tcpClient.Close()
                 System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
                 MessageBox.Show("Failed to read data from time server...", "", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
 

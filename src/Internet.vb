@@ -1,7 +1,7 @@
 Imports RtScr.Microsoft.Win32
 
 ''' <summary>
-''' Settings form for the browser and mail options. Checkboxes 1 to 5 write the registry only from
+''' Settings form for the browser and mail options. Checkboxes 1 to 6 write the registry only from
 ''' their Click handlers, so the Checked assignments made while loading in CheckStatus write
 ''' nothing. Each handler sets RegChd after its write.
 ''' </summary>
@@ -273,10 +273,10 @@ Public Class Internet
     End Sub
 
     ''' <summary>
-    ''' This handler runs on CheckStateChanged, not on Click. When CheckStatus changes Checked, the
-    ''' user agent is rewritten and RegChd is set while the form loads.
+    ''' Like the other boxes, this handler runs on Click, so the Checked value that CheckStatus sets
+    ''' while the form loads writes nothing.
     ''' </summary>
-    Private Sub CheckBox6_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox6.CheckStateChanged
+    Private Sub CheckBox6_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox6.Click
         Dim strTweaksUserAgent As String = Registry.GetString(Registry.RootKey.CurrentUser, "Software\Tweaks2K2 .NET SP", "Blazer")
         If CheckBox6.Checked Then
             ' The tag is appended to the saved copy, not to the current value. Toggling on and off

@@ -58,10 +58,11 @@ Public Class Main
         Dim x As String()
         Dim clave As Integer
 
-        ' Application.Exit does not end this method, so the steps below still run.
+        ' Application.Exit does not end this method, so it returns right after.
         If (File.Exists("\Windows\notes.exe") = True) Then
             MsgBox("Sorry, but this program is for SmartPhone. Your device is a Pocket PC Phone Edition")
             Application.Exit()
+            Exit Sub
         End If
 
         Dim w As Integer = Screen.PrimaryScreen.Bounds.Width

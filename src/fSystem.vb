@@ -331,6 +331,7 @@ Public Class fSystem
         Else
             Registry.DeleteValue(Registry.RootKey.CurrentUser, "ControlPanel\Sounds\MenuPopup", "Script")
         End If
+		RegChd = True
 	End Sub
 	
 	

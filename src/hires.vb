@@ -77,7 +77,7 @@ Public Class HiRes
 
         If objeto.GetType() Is GetType(System.Windows.Forms.PictureBox) Then
             nombrecontrol = TomaNombreControl(formulario, objeto)
-            If nombrecontrol.Substring(Len(nombrecontrol) - 3) = "_hi" Then
+            If Right(nombrecontrol, 3) = "_hi" Then
             Else
                 If Not (otro Is Nothing) Then
                 End If

@@ -25,6 +25,15 @@ Module ScreensTests
                                      End Sub)
     End Sub
 
+    Public Sub ScreenAdjustmentScalesAPictureHeldInNoField()
+        Dim f As New Form()
+        Dim dibujo As New PictureBox()
+        dibujo.Width = 100
+        f.Controls.Add(dibujo)
+        HiRes.AjustaADPI(f)
+        Same(136, dibujo.Width, "the picture's width at 96 dpi")
+    End Sub
+
     Public Sub SecurityChangesBothPolicies()
         Const Politicas As String = "HKLM\Security\Policies\Policies"
         Dim m As Main = StartMain()
