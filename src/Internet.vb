@@ -22,37 +22,34 @@ Public Class Internet
 
 
     Private Sub Internet_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim prResolution As Integer = Screen.PrimaryScreen.Bounds.Width
-        Dim SHResolution As Integer = Screen.PrimaryScreen.Bounds.Height
+        Dim ancho As Integer = Screen.PrimaryScreen.Bounds.Width
+        Dim alto As Integer = Screen.PrimaryScreen.Bounds.Height
         ' The form goes to HiRes.AjustaADPI only in portrait, where the width is smaller than the
         ' height.
-        If prResolution < SHResolution Then HiRes.AjustaADPI(Me)
+        If ancho < alto Then HiRes.AjustaADPI(Me)
         CheckStatus()
 
     End Sub
-    Private Function CheckStatus()
+    Private Sub CheckStatus()
         Dim CardNames() As String = GetStorageCardNames()
         Dim strIECache As String
-        Dim bndCardPresent As Boolean = False
-        Dim bndHardWareCard As Boolean = False
+        Dim bndNoHardWareCard As Boolean = False
         ' With zero or one card name, the device is treated as having no hardware card. Only a
         ' name equal to "STORAGE CARD", in any case, clears this flag again.
-        If CardNames.Length <= 1 Then bndHardWareCard = True
+        If CardNames.Length <= 1 Then bndNoHardWareCard = True
         For ncont As Integer = 0 To CardNames.Length - 1
             ' The built-in "Storage" volume is never offered as a target. The comparison ignores
             ' case because both sides are uppercased.
             If CardNames(ncont).ToUpper <> "STORAGE" Then
                 ComboBox1.Items.Add(CardNames(ncont))
-            Else
-                bndCardPresent = True
             End If
             If CardNames(ncont).ToUpper = "STORAGE CARD" Then
-                bndHardWareCard = False
+                bndNoHardWareCard = False
             End If
         Next
         ' "Windows" is always the last entry and stands for keeping the files in main memory.
         ComboBox1.Items.Add("Windows")
-        If bndHardWareCard = True Then
+        If bndNoHardWareCard = True Then
             ComboBox1.Text = "Windows"
             CheckBox1.Checked = False
             CheckBox1.Enabled = False
@@ -107,7 +104,7 @@ Public Class Internet
         End Try
         '--------------------------------------------Fin ForceOffSSL-------------------------------------------
         '--------------------------------------------Storage Card-------------------------------------------
-        If bndHardWareCard = True Then
+        If bndNoHardWareCard = True Then
             CheckBox5.Checked = False
             CheckBox5.Enabled = False
         Else
@@ -125,11 +122,11 @@ Public Class Internet
             '--------------------------------------------Fin de Storage Card-------------------------------------------
         End If
         If Registry.ExisteValor(Registry.RootKey.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Internet Settings\5.0\User Agent", "Default") Then
-            Dim strBluz As String = Registry.GetString(Registry.RootKey.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Internet Settings\5.0\User Agent", "Default")
+            Dim strUserAgent As String = Registry.GetString(Registry.RootKey.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Internet Settings\5.0\User Agent", "Default")
             ' The first user agent seen is saved under Blazer and is never overwritten afterwards.
             ' CheckBox6 always builds the agent from this saved copy.
-            If Not Registry.ExisteValor(Registry.RootKey.CurrentUser, "Software\Tweaks2K2 .NET SP", "Blazer") Then Registry.SetString(Registry.RootKey.CurrentUser, "Software\Tweaks2K2 .NET SP", "Blazer", strBluz)
-            If InStr(strBluz, "Blazer", CompareMethod.Text) <> 0 Then
+            If Not Registry.ExisteValor(Registry.RootKey.CurrentUser, "Software\Tweaks2K2 .NET SP", "Blazer") Then Registry.SetString(Registry.RootKey.CurrentUser, "Software\Tweaks2K2 .NET SP", "Blazer", strUserAgent)
+            If InStr(strUserAgent, "Blazer", CompareMethod.Text) <> 0 Then
                 CheckBox6.Checked = True
             Else
                 CheckBox6.Checked = False
@@ -140,7 +137,7 @@ Public Class Internet
             CheckBox6.Enabled = False
             CheckBox6.Checked = False
         End If
-    End Function
+    End Sub
 
 
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
@@ -276,7 +273,7 @@ Public Class Internet
     ''' Like the other boxes, this handler runs on Click, so the Checked value that CheckStatus sets
     ''' while the form loads writes nothing.
     ''' </summary>
-    Private Sub CheckBox6_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox6.Click
+    Private Sub CheckBox6_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox6.Click
         Dim strTweaksUserAgent As String = Registry.GetString(Registry.RootKey.CurrentUser, "Software\Tweaks2K2 .NET SP", "Blazer")
         If CheckBox6.Checked Then
             ' The tag is appended to the saved copy, not to the current value. Toggling on and off
