@@ -23,14 +23,14 @@ Public Class fSystem
 
 	Private Sub fSystem_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 		
-		Dim VGA As Integer
-        Dim QVGA As Integer
+		Dim ancho As Integer
+        Dim alto As Integer
 		
-		VGA = Screen.PrimaryScreen.Bounds.Width
-		QVGA = Screen.PrimaryScreen.Bounds.Height
+		ancho = Screen.PrimaryScreen.Bounds.Width
+		alto = Screen.PrimaryScreen.Bounds.Height
 		
 		' AjustaADPI runs only when the screen is taller than it is wide.
-		If VGA < QVGA Then
+		If ancho < alto Then
 			AjustaADPI(Me)
 		End If
 		
@@ -238,10 +238,10 @@ Public Class fSystem
     End Sub
 	
 	Private Sub CheckBox3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox3.Click
-        Dim preselect As String
+        Dim setnoanim As String
         Dim setanim As String
 
-        preselect = "<wap-provisioningdoc><characteristic type=""Registry""><characteristic type=""HKLM\System\GWE\Menu""><parm name=""AniType"" value=""0"" datatype=""integer"" /></characteristic></characteristic></wap-provisioningdoc>"
+        setnoanim = "<wap-provisioningdoc><characteristic type=""Registry""><characteristic type=""HKLM\System\GWE\Menu""><parm name=""AniType"" value=""0"" datatype=""integer"" /></characteristic></characteristic></wap-provisioningdoc>"
         setanim = "<wap-provisioningdoc><characteristic type=""Registry""><characteristic type=""HKLM\System\GWE\Menu""><parm name=""AniType"" value=""1"" datatype=""integer"" /></characteristic></characteristic></wap-provisioningdoc>"
         If CheckBox3.Checked = True Then
             Registry.SetInt(Registry.RootKey.LocalMachine, "System\GWE\Menu", "AniType", 1)
@@ -256,7 +256,7 @@ Public Class fSystem
             Registry.SetInt(Registry.RootKey.LocalMachine, "System\GWE\Menu", "AniType", 0)
             If Registry.GetInt(Registry.RootKey.LocalMachine, "System\GWE\Menu", "AniType") <> 0 Then
                 Try
-                    vxml.ProcessXml(preselect)
+                    vxml.ProcessXml(setnoanim)
                 Catch ex As Exception
                     Call PLockedMess()
                 End Try
@@ -267,16 +267,16 @@ Public Class fSystem
 	End Sub
 	
 	Private Sub CheckBox4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox4.Click
-        Dim limitpq4 As String
-        Dim limitpq8 As String
+        Dim limitOff As String
+        Dim limitOn As String
 
-        limitpq4 = "<wap-provisioningdoc><characteristic type=""Registry""><characteristic type=""HKLM\SYSTEM\GDI\GLYPHCACHE""><parm name=""limit"" value=""8192"" datatype=""integer"" /></characteristic></characteristic></wap-provisioningdoc>"
-        limitpq8 = "<wap-provisioningdoc><characteristic type=""Registry""><characteristic type=""HKLM\SYSTEM\GDI\GLYPHCACHE""><parm name=""limit"" value=""32768"" datatype=""integer"" /></characteristic></characteristic></wap-provisioningdoc>"
+        limitOff = "<wap-provisioningdoc><characteristic type=""Registry""><characteristic type=""HKLM\SYSTEM\GDI\GLYPHCACHE""><parm name=""limit"" value=""8192"" datatype=""integer"" /></characteristic></characteristic></wap-provisioningdoc>"
+        limitOn = "<wap-provisioningdoc><characteristic type=""Registry""><characteristic type=""HKLM\SYSTEM\GDI\GLYPHCACHE""><parm name=""limit"" value=""32768"" datatype=""integer"" /></characteristic></characteristic></wap-provisioningdoc>"
 		If CheckBox4.Checked = True Then
             Registry.SetInt(Registry.RootKey.LocalMachine, "SYSTEM\GDI\GLYPHCACHE", "limit", 32768)
             If Registry.GetInt(Registry.RootKey.LocalMachine, "SYSTEM\GDI\GLYPHCACHE", "limit") <> 32768 Then
                 Try
-                    vxml.ProcessXml(limitpq8)
+                    vxml.ProcessXml(limitOn)
                 Catch ex As Exception
                     Call PLockedMess()
                 End Try
@@ -285,7 +285,7 @@ Public Class fSystem
             Registry.SetInt(Registry.RootKey.LocalMachine, "SYSTEM\GDI\GLYPHCACHE", "limit", 8192)
             If Registry.GetInt(Registry.RootKey.LocalMachine, "SYSTEM\GDI\GLYPHCACHE", "limit") <> 8192 Then
                 Try
-                    vxml.ProcessXml(limitpq4)
+                    vxml.ProcessXml(limitOff)
                 Catch ex As Exception
                     Call PLockedMess()
                 End Try
@@ -432,7 +432,7 @@ Public Class fSystem
         ' result. Example: "My Phone " becomes "My_Phone". Escape then makes XML-special
         ' characters such as & and " safe inside the attribute.
         tID.Text = tID.Text.TrimEnd(" "c).Replace(" ", "_")
-        setcustomid = "<wap-provisioningdoc><characteristic type=""Registry""><characteristic type=""HKLM\Ident""><parm name=""Name"" value=""" & System.Security.SecurityElement.Escape(tID.Text.TrimEnd(" "c)) & """" & " datatype=" & Chr(34) & "string" & Chr(34) & " /></characteristic></characteristic></wap-provisioningdoc>"
+        setcustomid = "<wap-provisioningdoc><characteristic type=""Registry""><characteristic type=""HKLM\Ident""><parm name=""Name"" value=""" & System.Security.SecurityElement.Escape(tID.Text.TrimEnd(" "c)) & """ datatype=""string"" /></characteristic></characteristic></wap-provisioningdoc>"
 
         If CheckBox9.Checked = True Then
             ' The default name is refused here because CheckStatus treats "SmartPhone" as the
