@@ -89,7 +89,7 @@ Public Class fsystem2
         End If
         'verificamos provider
         res = ListValues(RootKey.LocalMachine, "SOFTWARE\Microsoft\RIL\OperatorNames")
-        Dim varl As String = ""
+        Dim provider As String = ""
         FoundD = False
         TextBox1.Text = ""
         CheckBox3.Checked = False
@@ -133,12 +133,12 @@ Public Class fsystem2
                 If tmp Is Nothing Then
                     'nada para leer salimos del loop
                 Else
-                    ComboBox1.Items.Add(tmp.Substring(tmp.ToString.LastIndexOf("=") + 1))
+                    ComboBox1.Items.Add(tmp.Substring(tmp.LastIndexOf("=") + 1))
                     ' InStr compares case-insensitively and finds the registry value name anywhere
                     ' in the line, including the display part. A nonzero position counts as True.
                     ' When several lines match, the last one wins.
                     If FoundD AndAlso InStr(tmp, res(0).nombre, CompareMethod.Text) Then
-                        varl = tmp.Substring(tmp.ToString.LastIndexOf("=") + 1)
+                        provider = tmp.Substring(tmp.LastIndexOf("=") + 1)
                     End If
                 End If
             Loop While Not tmp Is Nothing
@@ -146,9 +146,9 @@ Public Class fsystem2
         Catch err As Exception
             MsgBox("The file could not be read: " & err.Message)
         End Try
-        ' varl stays empty when nothing matched or no override exists, which leaves the combo text
-        ' blank.
-        ComboBox1.Text = varl
+        ' provider stays empty when nothing matched or no override exists, which leaves the combo
+        ' text blank.
+        ComboBox1.Text = provider
         'VERIFICAMOS SiSTEM PATH
         If ExisteStorageCard() Then
             Dim paths As String()
@@ -280,8 +280,8 @@ Public Class fsystem2
                     ' The comparison is exact and case-sensitive, and only trailing spaces are
                     ' trimmed from the combo text. With duplicate display names, the last matching
                     ' line gives curname.
-                    If tmp.Substring(tmp.ToString.LastIndexOf("=") + 1) = ComboBox1.Text.TrimEnd Then
-                        curname = tmp.Substring(0, tmp.ToString.LastIndexOf("="))
+                    If tmp.Substring(tmp.LastIndexOf("=") + 1) = ComboBox1.Text.TrimEnd Then
+                        curname = tmp.Substring(0, tmp.LastIndexOf("="))
                     End If
                 End If
             Loop While Not tmp Is Nothing
@@ -303,7 +303,7 @@ Public Class fsystem2
             End If
             ' Both values are user-controlled text placed inside double-quoted attributes, so they
             ' are escaped. An unescaped quote or "<" would break the document.
-            Dim tmpxmlOnstr As String = "<wap-provisioningdoc><characteristic type=""Registry""><characteristic type=""HKLM\SOFTWARE\Microsoft\RIL\OperatorNames""><parm name=""" & EscapeXml(curname) & """" & " value=" & """" & EscapeXml(TextBox1.Text) & """" & " datatype=" & """" & "string" & """" & " /></characteristic></characteristic></wap-provisioningdoc>"
+            Dim tmpxmlOnstr As String = "<wap-provisioningdoc><characteristic type=""Registry""><characteristic type=""HKLM\SOFTWARE\Microsoft\RIL\OperatorNames""><parm name=""" & EscapeXml(curname) & """ value=""" & EscapeXml(TextBox1.Text) & """ datatype=""string"" /></characteristic></characteristic></wap-provisioningdoc>"
             Try
                 vxml.ProcessXml(tmpxmlOnstr)
             Catch ex As Exception
@@ -320,14 +320,14 @@ Public Class fsystem2
         Else         'Checkbox no checado
             ' The name to remove is taken from the registry, not from the file, so it is the value
             ' actually stored.
-            Dim i As Registry.valor_registro()
-            i = ListValues(RootKey.LocalMachine, "SOFTWARE\Microsoft\RIL\OperatorNames")
-            If i.Length = 0 Then
+            Dim res As Registry.valor_registro()
+            res = ListValues(RootKey.LocalMachine, "SOFTWARE\Microsoft\RIL\OperatorNames")
+            If res.Length = 0 Then
             Else
-                curname = (i(0).nombre)
+                curname = res(0).nombre
                 ' noparm asks the registry provider to remove the value named curname instead of
                 ' setting it.
-                Dim tmpxmlOffstr As String = "<wap-provisioningdoc><characteristic type=""Registry""><characteristic type=""HKLM\SOFTWARE\Microsoft\RIL\OperatorNames""><noparm name=""" & EscapeXml(curname) & """" & " value=" & """" & EscapeXml(TextBox1.Text) & """" & " datatype=" & """" & "string" & """" & " /></characteristic></characteristic></wap-provisioningdoc>"
+                Dim tmpxmlOffstr As String = "<wap-provisioningdoc><characteristic type=""Registry""><characteristic type=""HKLM\SOFTWARE\Microsoft\RIL\OperatorNames""><noparm name=""" & EscapeXml(curname) & """ value=""" & EscapeXml(TextBox1.Text) & """ datatype=""string"" /></characteristic></characteristic></wap-provisioningdoc>"
                 Try
                     vxml.ProcessXml(tmpxmlOffstr)
                 Catch ex As Exception
@@ -339,7 +339,7 @@ Public Class fsystem2
                 End Try
                 ' Clears and unlocks the inputs so that another provider and name can be chosen.
                 ComboBox1.Text = ""
-                combobox1.Refresh()            'forzando refresh
+                ComboBox1.Refresh()            'forzando refresh
                 TextBox1.Text = ""
                 ComboBox1.Enabled = True
                 TextBox1.Enabled = True
@@ -413,24 +413,24 @@ Public Class fsystem2
             ' Twelve sources map onto six card file names, because each DLL is listed both under
             ' Program Files and under \Storage\Windows. A later source with the same name replaces
             ' the card copy left by an earlier one.
-            Dim resco(11) As String
-            resco(0) = "\Storage\Program Files\Resco\RZipShell.dll"
-            resco(1) = "\Storage\Program Files\Resco\RFileShell.dll"
-            resco(2) = "\Storage\Program Files\Resco\RCrypting.dll"
-            resco(3) = "\Storage\Windows\RZipShell.dll"
-            resco(4) = "\Storage\Windows\RFileShell.dll"
-            resco(5) = "\Storage\Windows\RCrypting.dll"
-            resco(6) = "\Storage\Program Files\Microsoft Pocket Streets\PsBthGps.dll"
-            resco(7) = "\Storage\Program Files\Microsoft Pocket Streets\PSDevSet.dll"
-            resco(8) = "\Storage\Program Files\BetaPlayer\gx.dll"
-            resco(9) = "\Storage\Windows\PsBthGps.dll"
-            resco(10) = "\Storage\Windows\PSDevSet.dll"
-            resco(11) = "\Storage\Windows\gx.dll"
+            Dim dlls(11) As String
+            dlls(0) = "\Storage\Program Files\Resco\RZipShell.dll"
+            dlls(1) = "\Storage\Program Files\Resco\RFileShell.dll"
+            dlls(2) = "\Storage\Program Files\Resco\RCrypting.dll"
+            dlls(3) = "\Storage\Windows\RZipShell.dll"
+            dlls(4) = "\Storage\Windows\RFileShell.dll"
+            dlls(5) = "\Storage\Windows\RCrypting.dll"
+            dlls(6) = "\Storage\Program Files\Microsoft Pocket Streets\PsBthGps.dll"
+            dlls(7) = "\Storage\Program Files\Microsoft Pocket Streets\PSDevSet.dll"
+            dlls(8) = "\Storage\Program Files\BetaPlayer\gx.dll"
+            dlls(9) = "\Storage\Windows\PsBthGps.dll"
+            dlls(10) = "\Storage\Windows\PSDevSet.dll"
+            dlls(11) = "\Storage\Windows\gx.dll"
             Dim dllfile As String
-            Dim tmpvar As Long = 0
+            Dim bytesmoved As Long = 0
             Cursor.Current = Cursors.WaitCursor
             ' Missing source files are skipped silently.
-            For Each dllfile In resco
+            For Each dllfile In dlls
                 If File.Exists(dllfile) Then
                     tmpfile = GetFileName(dllfile)
                     If File.Exists("\Storage Card\System\" & tmpfile) Then
@@ -441,7 +441,7 @@ Public Class fsystem2
                             File.Move(dllfile, "\Storage Card\System\" & tmpfile)
                             ' FileSize is read only after a successful Move, so failed files add
                             ' nothing to the total.
-                            tmpvar += FileSize("\Storage Card\System\" & tmpfile)
+                            bytesmoved += FileSize("\Storage Card\System\" & tmpfile)
                         Catch ex As Exception
                             ' The cursor is reset before the message box. The loop then goes on
                             ' with the next file without restoring the wait cursor.
@@ -451,7 +451,7 @@ Public Class fsystem2
                     Else
                         Try
                             File.Move(dllfile, "\Storage Card\System\" & tmpfile)
-                            tmpvar += FileSize("\Storage Card\System\" & tmpfile)
+                            bytesmoved += FileSize("\Storage Card\System\" & tmpfile)
                         Catch ex As Exception
                             Cursor.Current = Cursors.Default
                             MsgBox("File " & tmpfile & " in use. Please, close all applications and try again")
@@ -460,11 +460,10 @@ Public Class fsystem2
                 End If
             Next
             Cursor.Current = Cursors.Default
-            Dim tmpKblocal As Double
-            ' tmpvar is in bytes. For example, 1536 bytes gives 1.5 KB, and 160000 bytes gives
-            ' 156.25 KB.
-            tmpKblocal = Math.Round(CDbl(tmpvar / 1024), 2)            'fix el 2 lugares dps del punto
-            MsgBox(tmpKblocal.ToString & " KBs has been moved to your Storage Card.")
+            Dim kbmoved As Double
+            ' For example, 1536 bytes gives 1.5 KB, and 160000 bytes gives 156.25 KB.
+            kbmoved = Math.Round(bytesmoved / 1024, 2)            'fix el 2 lugares dps del punto
+            MsgBox(kbmoved.ToString & " KBs has been moved to your Storage Card.")
         Else
             MsgBox("Please, apply first the registry hack to include the Storage Card in your System Path and be sure that you have turned off/on your phone before you use this option again.")
         End If
@@ -476,18 +475,18 @@ Public Class fsystem2
     ''' </summary>
     Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
         MsgBox("This option will only move back to RAM, files that previously were moved out of RAM by Tweaks2K2.")
-        Dim resco(5) As String
+        Dim dlls(5) As String
         Dim tmpfile As String
-        resco(0) = "\Storage\Program Files\Resco\RZipShell.dll"
-        resco(1) = "\Storage\Program Files\Resco\RFileShell.dll"
-        resco(2) = "\Storage\Program Files\Resco\RCrypting.dll"
-        resco(3) = "\Storage\Program Files\Microsoft Pocket Streets\PsBthGps.dll"
-        resco(4) = "\Storage\Program Files\Microsoft Pocket Streets\PSDevSet.dll"
-        resco(5) = "\Storage\Program Files\BetaPlayer\gx.dll"
+        dlls(0) = "\Storage\Program Files\Resco\RZipShell.dll"
+        dlls(1) = "\Storage\Program Files\Resco\RFileShell.dll"
+        dlls(2) = "\Storage\Program Files\Resco\RCrypting.dll"
+        dlls(3) = "\Storage\Program Files\Microsoft Pocket Streets\PsBthGps.dll"
+        dlls(4) = "\Storage\Program Files\Microsoft Pocket Streets\PSDevSet.dll"
+        dlls(5) = "\Storage\Program Files\BetaPlayer\gx.dll"
         Dim dllfile As String
-        Dim tmpvar As Long = 0
+        Dim bytesmoved As Long = 0
         Cursor.Current = Cursors.WaitCursor
-        For Each dllfile In resco
+        For Each dllfile In dlls
             tmpfile = GetFileName(dllfile)
             ' Nothing is moved unless the card copy exists, so files never moved out are left
             ' alone.
@@ -499,7 +498,7 @@ Public Class fsystem2
                         ' removed first.
                         DeleteFile(dllfile)
                         File.Move("\Storage Card\System\" & tmpfile, dllfile)
-                        tmpvar += FileSize(dllfile)
+                        bytesmoved += FileSize(dllfile)
                     Catch ex As Exception
                         Cursor.Current = Cursors.Default
                         MsgBox("File " & tmpfile & " in use. Please, close all applications and try again")
@@ -507,7 +506,7 @@ Public Class fsystem2
                 Else
                     Try
                         File.Move("\Storage Card\System\" & tmpfile, dllfile)
-                        tmpvar += FileSize(dllfile)
+                        bytesmoved += FileSize(dllfile)
                     Catch ex As Exception
                         Cursor.Current = Cursors.Default
                         MsgBox("File " & tmpfile & " in use. Please, close all applications and try again")
@@ -518,10 +517,10 @@ Public Class fsystem2
             End If
         Next
         Cursor.Current = Cursors.Default
-        Dim tmpKb As Double
+        Dim kbmoved As Double
         ' Byte total converted to KB with two decimals, as in MenuItem4.
-        tmpKb = Math.Round(CDbl(tmpvar / 1024), 2)            'fix el 2 lugares dps del punto
-        MsgBox(tmpKb.ToString & " KBs has been moved to your RAM.")
+        kbmoved = Math.Round(bytesmoved / 1024, 2)            'fix el 2 lugares dps del punto
+        MsgBox(kbmoved.ToString & " KBs has been moved to your RAM.")
     End Sub
 
     Private Sub CheckBox5_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox5.CheckStateChanged
