@@ -55,8 +55,8 @@ Public Class Main
     End Sub
 
     Private Sub Main_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim x As String()
-        Dim clave As Integer
+        Dim paths As String()
+        Dim timeout As Integer
 
         ' Application.Exit does not end this method, so it returns right after.
         If (File.Exists("\Windows\notes.exe") = True) Then
@@ -87,8 +87,8 @@ Public Class Main
         End If
         ' SysPath is copied from the machine key only once; later starts keep the stored copy.
         If (Registry.ExisteValor(Registry.RootKey.CurrentUser, "Software\Tweaks2K2 .NET SP", "SysPath") = False) Then
-            x = Registry.GetStringMulti(Registry.RootKey.LocalMachine, "Loader", "SystemPath")
-            Registry.SetStringMulti(Registry.RootKey.CurrentUser, "Software\Tweaks2K2 .NET SP", "SysPath", x)
+            paths = Registry.GetStringMulti(Registry.RootKey.LocalMachine, "Loader", "SystemPath")
+            Registry.SetStringMulti(Registry.RootKey.CurrentUser, "Software\Tweaks2K2 .NET SP", "SysPath", paths)
         End If
 
         ' NoSplashTime is 1 when the machine key has no MSShutdownTimeout, otherwise 0.
@@ -100,10 +100,10 @@ Public Class Main
         End If
         ' Both timeouts are copied only once, and only when the machine key has MSShutdownTimeout.
         If (Registry.ExisteValor(Registry.RootKey.CurrentUser, "Software\Tweaks2K2 .NET SP", "MSShutdownTimeout") = False And Registry.ExisteValor(Registry.RootKey.LocalMachine, "SOFTWARE\Microsoft\Splash Screen", "MSShutdownTimeout") = True) Then
-            clave = Registry.GetInt(Registry.RootKey.LocalMachine, "SOFTWARE\Microsoft\Splash Screen", "CarrierShutdownTimeout")
-            Registry.SetInt(Registry.RootKey.CurrentUser, "Software\Tweaks2K2 .NET SP", "CarrierShutdownTimeout", clave)
-            clave = Registry.GetInt(Registry.RootKey.LocalMachine, "SOFTWARE\Microsoft\Splash Screen", "MSShutdownTimeout")
-            Registry.SetInt(Registry.RootKey.CurrentUser, "Software\Tweaks2K2 .NET SP", "MSShutdownTimeout", clave)
+            timeout = Registry.GetInt(Registry.RootKey.LocalMachine, "SOFTWARE\Microsoft\Splash Screen", "CarrierShutdownTimeout")
+            Registry.SetInt(Registry.RootKey.CurrentUser, "Software\Tweaks2K2 .NET SP", "CarrierShutdownTimeout", timeout)
+            timeout = Registry.GetInt(Registry.RootKey.LocalMachine, "SOFTWARE\Microsoft\Splash Screen", "MSShutdownTimeout")
+            Registry.SetInt(Registry.RootKey.CurrentUser, "Software\Tweaks2K2 .NET SP", "MSShutdownTimeout", timeout)
         End If
 
         ' Load checks the key and trial only while veces is 0, and sets it to 1 right after.
