@@ -160,20 +160,18 @@ ByVal lpSystemPowerStatus As SYSTEM_POWER_STATUS_EX2, ByVal dwLen As UInt32, ByV
     Public Sub SetInputMode(ByVal ctrl As Control, ByVal mode As InputMode)
 
 
-        Dim API_GET_CONTROL = 5
-        Dim EM_SP_SETINPUTMODE As UShort = UShort.Parse(&HDE)
+        Const GW_CHILD As Integer = 5
+        Const EM_SP_SETINPUTMODE As UShort = &HDE
 
         ctrl.Capture = True
 
         Dim hwnd = GetCapture()
         ctrl.Capture = False
 
-        ' A uCmd of 5 is GW_CHILD, the first child window. That child receives the input-mode
-        ' message.
-        Dim hwndChild = GetWindow(hwnd, API_GET_CONTROL)
+        ' The first child window receives the input-mode message.
+        Dim hwndChild = GetWindow(hwnd, GW_CHILD)
 
-        SendMessage(hwndChild, EM_SP_SETINPUTMODE, _
-            UShort.Parse(0), UShort.Parse(mode))
+        SendMessage(hwndChild, EM_SP_SETINPUTMODE, 0, mode)
 
     End Sub
 
@@ -220,7 +218,7 @@ ByVal lpSystemPowerStatus As SYSTEM_POWER_STATUS_EX2, ByVal dwLen As UInt32, ByV
             End If
         Next
 
-        Dim getList() As String = CType(ArrStorage.ToArray(System.Type.GetType("System.String")), String())
+        Dim getList() As String = CType(ArrStorage.ToArray(GetType(String)), String())
         Return getList
 
     End Function
@@ -253,7 +251,7 @@ ByVal lpSystemPowerStatus As SYSTEM_POWER_STATUS_EX2, ByVal dwLen As UInt32, ByV
     Public Function GetFileName(ByVal vlongname As String) As String
         vlongname = Trim(vlongname)
         ' With no backslash, LastIndexOf gives -1, so the whole string is returned.
-        vlongname = vlongname.Substring(vlongname.ToString.LastIndexOf("\") + 1)
+        vlongname = vlongname.Substring(vlongname.LastIndexOf("\") + 1)
         Return vlongname
 
     End Function
@@ -436,7 +434,7 @@ ByVal lpSystemPowerStatus As SYSTEM_POWER_STATUS_EX2, ByVal dwLen As UInt32, ByV
     Public strOEM As String
 
 
-    Public Function DeleteFile(ByVal filename As String)
+    Public Sub DeleteFile(ByVal filename As String)
         Dim fi As New System.IO.FileInfo(filename)
         ' The read-only flag is cleared first so File.Delete does not fail on read-only files. It
         ' is subtracted only when set, so no other attribute bit is altered.
@@ -445,7 +443,7 @@ ByVal lpSystemPowerStatus As SYSTEM_POWER_STATUS_EX2, ByVal dwLen As UInt32, ByV
         End If
 
         System.IO.File.Delete(filename)
-    End Function
+    End Sub
 
     Public Function OSType() As String
 
@@ -517,16 +515,13 @@ ByVal lpSystemPowerStatus As SYSTEM_POWER_STATUS_EX2, ByVal dwLen As UInt32, ByV
     End Sub
 
     Public Function fstrOEM()
-        Dim i As Integer
         Dim s As String
-        Dim sGM As String
         ' The API writes into this 128-character buffer of spaces. Trim removes the unused
         ' padding, and the result is also kept in strOEM.
         s = Space(128)
-        sGM = ""
-        i = SystemParametersInfo(SPI_GETOEMINFO, s.Length, s, 0)
+        SystemParametersInfo(SPI_GETOEMINFO, s.Length, s, 0)
         strOEM = s.Trim()
-        Return s.Trim()
+        Return strOEM
     End Function
 
     ''' <summary>
@@ -534,19 +529,17 @@ ByVal lpSystemPowerStatus As SYSTEM_POWER_STATUS_EX2, ByVal dwLen As UInt32, ByV
     ''' 67108864 / 1048576 = 64.
     ''' </summary>
     Function TotalMemory() As Double
-        Dim a As Integer
-        Dim ab, bb, tb As ULong
-        a = GetDiskFreeSpaceEx("", ab, bb, tb)
+        Dim libre, total, totallibre As ULong
+        GetDiskFreeSpaceEx("", libre, total, totallibre)
 
-        Dim disco As Double = Math.Round(CType(bb / 1048576, Decimal), 2)
+        Dim disco As Double = Math.Round(CType(total / 1048576, Decimal), 2)
         Dim mem As New MEMORYSTATUS
 
         GlobalMemoryStatus(mem)
 
-        Dim tm As Double = Math.Round(CType(mem.dwAvailPhys / 1048576, Decimal), 2)
-        Dim ttm As Double = Math.Round(CType(mem.dwTotalPhys / 1048576, Decimal), 2)
+        Dim ram As Double = Math.Round(CType(mem.dwTotalPhys / 1048576, Decimal), 2)
 
-        Return ttm + disco
+        Return ram + disco
 
     End Function
     Public Function ExtraeArchivo(ByVal nomrec As String, Optional ByVal carpeta As String = "", Optional ByVal archivo As String = "") As Integer
@@ -555,7 +548,7 @@ ByVal lpSystemPowerStatus As SYSTEM_POWER_STATUS_EX2, ByVal dwLen As UInt32, ByV
 
             'Determinamos la carpeta de la aplicación si no lo han informado
             Dim laappDVA As [Assembly] = [Assembly].GetExecutingAssembly()
-            Dim captura As [System].Byte
+            Dim captura As Byte
             ' The resource name is the assembly name, a dot, then nomrec. nomrec must include the
             ' file extension.
             Dim srecurso As String = laappDVA.GetName.Name & "." & nomrec
@@ -627,7 +620,7 @@ ByVal lpSystemPowerStatus As SYSTEM_POWER_STATUS_EX2, ByVal dwLen As UInt32, ByV
 
 
         Try
-            tcpClient.Connect("time.nist.gov", System.Convert.ToInt16("13"))
+            tcpClient.Connect("time.nist.gov", 13)
             success = True
         Catch ex As System.Exception
 
@@ -642,7 +635,7 @@ ByVal lpSystemPowerStatus As SYSTEM_POWER_STATUS_EX2, ByVal dwLen As UInt32, ByV
                 Dim nistStream As System.Net.Sockets.NetworkStream = tcpClient.GetStream()
                 ' Reads up to 64 bytes in a single call, and 64 bytes are decoded whatever the
                 ' count read. The buffer has 65 elements because its upper bound is 64.
-                nistStream.Read(nistDatum, 0, System.Convert.ToInt16(64))
+                nistStream.Read(nistDatum, 0, 64)
                 text1 = System.Text.Encoding.ASCII.GetString(nistDatum, 0, 64)
                 tcpClient.Close()
 
@@ -672,8 +665,6 @@ ByVal lpSystemPowerStatus As SYSTEM_POWER_STATUS_EX2, ByVal dwLen As UInt32, ByV
     Public Sub ponHora()
         Dim sDateTime As String
         Try
-
-            sDateTime = ""
 
             sDateTime = text1.Substring(7, 17)
             Dim lYear As Int32 = 2000 + Val(sDateTime.Substring(0, 2))
@@ -712,7 +703,7 @@ ByVal lpSystemPowerStatus As SYSTEM_POWER_STATUS_EX2, ByVal dwLen As UInt32, ByV
             st.wHour = System.Convert.ToUInt16(tempDateTimeUtc.Hour)
             st.wMinute = System.Convert.ToUInt16(tempDateTimeUtc.Minute)
             st.wSecond = System.Convert.ToUInt16(tempDateTimeUtc.Second)
-            st.wMilliseconds = System.Convert.ToUInt16(0)
+            st.wMilliseconds = 0
             systime.SetSystemTime(st)
             MessageBox.Show("Time Ajusted", "Tweaks2K2 .NET", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
 
@@ -726,8 +717,7 @@ ByVal lpSystemPowerStatus As SYSTEM_POWER_STATUS_EX2, ByVal dwLen As UInt32, ByV
     Public Function GetFolderPath(ByVal folder As SpecialFolder) As String
         Const MAX_PATH = 260
         Dim path As New StringBuilder(MAX_PATH + 2)
-        If Not SHGetSpecialFolderPath(IntPtr.Zero, path, folder, 0) Then
-        End If
+        SHGetSpecialFolderPath(IntPtr.Zero, path, folder, 0)
         Return path.ToString
     End Function
 
