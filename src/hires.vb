@@ -72,9 +72,6 @@ Public Class HiRes
         objeto.Width = (objeto.Width * escala)
         objeto.Height = (objeto.Height * escala)
 
-        If objeto.GetType() Is GetType(System.Windows.Forms.ToolBar) AndAlso dpi = 131 Then
-        End If
-
         If objeto.GetType() Is GetType(System.Windows.Forms.PictureBox) Then
             nombrecontrol = TomaNombreControl(formulario, objeto)
             If Right(nombrecontrol, 3) = "_hi" Then
