@@ -1,5 +1,5 @@
-/* Stand-in for the phone's system library, coredll.dll. Only the functions that the program's
-   jobs reach, each doing its work on this machine. Built by the build as libcoredll.so and mapped
+/* Stand-in for the phone's system library, coredll.dll. Only the functions that the program
+   reaches, each doing its work on this machine. Built by the build as libcoredll.so and mapped
    with Mono's dllmap (coredll.config). Settings, from the environment:
      COREDLL_DPI   the screen's DPI (96 when unset)
      COREDLL_LOG   a file where CreateProcess and SetSystemTime record what they were asked
