@@ -28,24 +28,24 @@ Public Class HiRes
         dpi = GetDeviceCaps(scrDC, LOGPIXELSX)
 
         ' Release the device context. 
-        scrDC = ReleaseDC(0, scrDC)
+        ReleaseDC(0, scrDC)
         Return dpi
     End Function
 
     Public Shared Sub AjustaADPI(ByVal formulario As System.Windows.Forms.Form)
         Dim res As Boolean
-        Dim nres As Integer
+        Dim dpi As Integer
         Dim anchopantalla As Integer
 
         anchopantalla = System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width
         ' Scaling applies only to screens exactly 240 or 320 pixels wide.
         res = (anchopantalla = 240 Or anchopantalla = 320)
 
-        nres = BuscaDPI()
+        dpi = BuscaDPI()
 
         If Not res Then Exit Sub
 
-        EscalaObjeto(formulario, formulario, 1.3636, nres)
+        EscalaObjeto(formulario, formulario, 1.3636, dpi)
     End Sub
 
     Private Shared Sub EscalaObjeto(ByVal formulario As System.Windows.Forms.Form, _
